@@ -12,8 +12,9 @@ Public Class StartTests
         ConfigurationManager.Item("CostPerPack") = "9"
         ConfigurationManager.Item("RegistrationCode") = "00000"
 
-        RunClosingWindows(Nothing, AddressOf Program.Main)
+        Dim closed As Integer = RunClosingWindows(Nothing, AddressOf Program.Main)
 
+        Assert.Equal(1, closed)
 
         Assert.Equal(20, Program.user.CigarettesPerDay)
         Assert.Equal(5D, Program.user.CostPerPack)
