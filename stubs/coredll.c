@@ -57,9 +57,15 @@ int RegOpenKeyEx(int hKey, const char *lpSubKey, int ulOptions, int samDesired, 
     return ERROR_SUCCESS;
 }
 
+/* The folder of a key that RegOpenKeyEx opened, or NULL for any other handle. */
+static const char *key_path(int hKey)
+{
+    return hKey < 1 || hKey > MAX_KEYS ? NULL : keys[hKey - 1];
+}
+
 int RegCloseKey(int hKey)
 {
-    if (hKey < 1 || hKey > MAX_KEYS || keys[hKey - 1] == NULL)
+    if (key_path(hKey) == NULL)
         return ERROR_INVALID_HANDLE;
     free(keys[hKey - 1]);
     keys[hKey - 1] = NULL;
@@ -75,9 +81,9 @@ int RegQueryValueEx(int hKey, const char *lpValueName, int lpReserved, int *lpTy
     FILE *file;
     int size;
 
-    if (hKey < 1 || hKey > MAX_KEYS || keys[hKey - 1] == NULL)
+    if (key_path(hKey) == NULL)
         return ERROR_INVALID_HANDLE;
-    snprintf(path, sizeof path, "%s/%s", keys[hKey - 1], lpValueName ? lpValueName : "");
+    snprintf(path, sizeof path, "%s/%s", key_path(hKey), lpValueName ? lpValueName : "");
     if (stat(path, &st) != 0 || !S_ISREG(st.st_mode))
         return ERROR_FILE_NOT_FOUND;
     size = (int)st.st_size;
