@@ -93,6 +93,12 @@ Public Class EditProfile
             Dim timeOnly As DateTime = DateTime.Parse( _
                                               Me.txtQuitTime.Text)
 
+            ' CInt and CDec overflow on very long digit strings. Both are converted before the
+            ' profile changes, so the Catch below reports it, the form stays open and nothing is
+            ' changed.
+            Dim cigarettesPerDay As Integer = CInt(Me.txtCigarettesPerDay.Text)
+            Dim costPerPack As Decimal = CDec(Me.txtCostPerPack.Text)
+
             ' Combines the picker's day with the typed hour and minute. Seconds are dropped.
             Program.user.QuitDate = CDate(DateTime.Parse( _
                                       Me.dtpQuitDate.Value.Year & "-" & _
@@ -106,15 +112,11 @@ Public Class EditProfile
                     Item("QuitDate") = Program.user.QuitDate. _
                                  ToString("yyyy'-'MM'-'dd'T'HH':'mm':'ss")
 
-            ' CInt overflows on very long digit strings. The Catch below reports it and the form
-            ' stays open.
-            Program.user.CigarettesPerDay = CInt(Me.txtCigarettesPerDay. _
-                                                    Text)
+            Program.user.CigarettesPerDay = cigarettesPerDay
             ConfigurationManager.Item("CigarettesPerDay") = _
                                    CStr(Program.user.CigarettesPerDay)
 
-            Program.user.CostPerPack = CDec(Me.txtCostPerPack. _
-                                            Text)
+            Program.user.CostPerPack = costPerPack
             ConfigurationManager.Item("CostPerPack") = _
                                    CStr(Program.user.CostPerPack)
 
