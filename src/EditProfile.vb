@@ -100,17 +100,17 @@ Public Class EditProfile
             Dim costPerPack As Decimal = CDec(Me.txtCostPerPack.Text)
 
             ' Combines the picker's day with the typed hour and minute. Seconds are dropped.
-            Program.user.QuitDate = CDate(DateTime.Parse( _
+            Program.user.QuitDate = DateTime.Parse( _
                                       Me.dtpQuitDate.Value.Year & "-" & _
                                       Me.dtpQuitDate.Value.Month & "-" & _
                                       Me.dtpQuitDate.Value.Day & " " & _
                                       timeOnly.Hour & ":" & _
-                                      timeOnly.Minute))
+                                      timeOnly.Minute)
             ' Written with a fixed pattern and literal separators, so the text does not depend on
             ' the current culture's date format.
             ConfigurationManager. _
                     Item("QuitDate") = Program.user.QuitDate. _
-                                 ToString("yyyy'-'MM'-'dd'T'HH':'mm':'ss")
+                                 ToString(Utility.SORTABLE_DATETIME_FORMAT)
 
             Program.user.CigarettesPerDay = cigarettesPerDay
             ConfigurationManager.Item("CigarettesPerDay") = _
