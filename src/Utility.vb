@@ -20,10 +20,8 @@ Public Class Utility
     ''' </summary>
     Public Shared Function ValidateTimeString(ByVal text As String) As Boolean
 
-        Dim l_regexpTest As System.Text.RegularExpressions.Regex = New System.Text.RegularExpressions.Regex(String.Format("^((([0]?[1-9]|1[0-2])(:|\.|\{0})[0-5][0-9]( )?(AM|am|aM|Am|a.m.|PM|pm|pM|Pm|p.m.))|(([0]?[0-9]|1[0-9]|2[0-3])(:|\.|\{0})[0-5][0-9]))$", System.Globalization.CultureInfo.CurrentCulture.DateTimeFormat.TimeSeparator))
-        Dim result As Boolean = l_regexpTest.IsMatch(text)
-
-        Return result
+        Dim timeRegex As System.Text.RegularExpressions.Regex = New System.Text.RegularExpressions.Regex(String.Format("^((([0]?[1-9]|1[0-2])(:|\.|\{0})[0-5][0-9]( )?(AM|am|aM|Am|a.m.|PM|pm|pM|Pm|p.m.))|(([0]?[0-9]|1[0-9]|2[0-3])(:|\.|\{0})[0-5][0-9]))$", System.Globalization.CultureInfo.CurrentCulture.DateTimeFormat.TimeSeparator))
+        Return timeRegex.IsMatch(text)
 
     End Function
     ''' <summary>
